@@ -5,7 +5,7 @@ Module Module_SaveLoad
     ''' <summary>
     ''' Culture used to format coordinates in the map URL and in the report text.
     ''' </summary>
-    Friend GCI As Globalization.CultureInfo
+    Friend GCI As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
     '=================================================================
     ' Application title and version

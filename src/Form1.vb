@@ -54,7 +54,9 @@ Public Class Form1
     ' Open log folder
     '----------------------------------------------
     Private Sub btn_OpenLogFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OpenLogFolder.Click
-        Process.Start(Application.StartupPath & "\LogFiles\")
+        ' Quoted, with the last backslash doubled, the path arrives whole: Windows and Mono both
+        ' read "\\" before the closing quote as one backslash, and Mono reads a lone one as an escape.
+        Process.Start("explorer.exe", """" & Application.StartupPath & "\LogFiles\\""")
     End Sub
 
     '----------------------------------------------
@@ -169,7 +171,9 @@ Public Class Form1
     Private Sub TextBox_SelectAllLine(ByRef tbox As TextBox)
         If tbox.Lines.Length = 0 Then Exit Sub
         Dim sel_begin As Integer = tbox.SelectionStart
-        Dim LineFirst As Integer = tbox.GetLineFromCharIndex(sel_begin)
+        ' The line breaks before the caret give its line; Mono's GetLineFromCharIndex counts lines
+        ' from 1, so it would select the line below.
+        Dim LineFirst As Integer = UBound(Split(tbox.Text.Substring(0, sel_begin), vbLf))
         Dim FirstCharInLine As Integer = tbox.GetFirstCharIndexFromLine(LineFirst)
         Dim StrLen As Integer = tbox.Lines(LineFirst).Length
         tbox.Select(FirstCharInLine, StrLen)    'Select(Start, Length)

@@ -53,6 +53,23 @@ Friend Module FormDriver
         t.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Has the stand-ins in stubs/ (first on PATH) append what they are handed to an emptied file,
+    ''' and returns a function that waits for that file to hold the given number of lines.
+    ''' </summary>
+    Friend Function RecordStubCalls() As Func(Of Integer, String())
+        Dim calls = Path.Combine(Path.GetTempPath(), "SelveNo_stub_calls.txt")
+        File.WriteAllText(calls, "")
+        Environment.SetEnvironmentVariable("STUB_LOG", calls)
+        Return Function(count)
+                   Dim until = DateTime.Now.AddSeconds(10)
+                   Do While File.ReadAllLines(calls).Length < count AndAlso DateTime.Now < until
+                       Threading.Thread.Sleep(50)
+                   Loop
+                   Return File.ReadAllLines(calls)
+               End Function
+    End Function
+
     Private Function FileNameBox(parent As Control) As ComboBox
         For Each c As Control In parent.Controls
             Dim box = TryCast(c, ComboBox)

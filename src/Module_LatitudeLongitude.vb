@@ -19,7 +19,9 @@ Module Module_LatitudeLongitude
     ''' Formats the absolute value as degrees, minutes and seconds. 45.5 gives 45°30'00".
     ''' </summary>
     Private Function convert(ByVal d As Decimal) As String
-        d = Math.Abs(d)
+        ' Half a second (1/7200 degree) is added so that the floors below round to the nearest
+        ' second and carry 60 seconds into the minutes and degrees.
+        d = Math.Abs(d) + 1D / 7200
         Dim dd As Integer = CInt(Math.Floor(d))
         ' Two digits minimum; longitudes of 100 or more show three.
         Dim s As String = dd.ToString("00") & "°"
@@ -31,9 +33,7 @@ Module Module_LatitudeLongitude
         '--
         d = d - dd
         d = d * 60
-        ' CInt rounds to nearest, halves to even, instead of flooring: 44.5 gives 44 and 45.5
-        ' gives 46.
-        dd = CInt(d)
+        dd = CInt(Math.Floor(d))
         s &= dd.ToString("00") & """"
 
         Return s

@@ -53,7 +53,9 @@ Module Module_UavLogReader
         ' Empty string and variables
         GpsDateString = Nothing
         ' GpsDateString is Nothing again, so the first valid GPS line of the new file sets the
-        ' time reference. Started, coordinates and GPS times keep earlier values.
+        ' time reference. Started is cleared, so a stop needs a start of this file; coordinates
+        ' and GPS times keep earlier values.
+        Started = False
         LogCsvString = ""
         OutString = ""
         InCounter = 0
@@ -66,12 +68,16 @@ Module Module_UavLogReader
 
         '--- Read a file... text is automatically converted from ANSI or UNICODE
         Dim fp As IO.StreamReader = New System.IO.StreamReader(InFileName)
-        While Not fp.EndOfStream
-            InString = fp.ReadLine
-            InCounter += 1
-            DecodeFileLine(InString)
-        End While
-        fp.Close()
+        Try
+            While Not fp.EndOfStream
+                InString = fp.ReadLine
+                InCounter += 1
+                DecodeFileLine(InString)
+            End While
+        Finally
+            ' Closed when a line fails to decode too, so the log file is not left locked.
+            fp.Close()
+        End Try
 
         '--- Write text to screen
         Form1.txt_LogList.Text = "File length = " & InCounter.ToString & " lines" & vbCrLf & vbCrLf
@@ -114,9 +120,9 @@ Module Module_UavLogReader
                         ' Record the time
                         MicrosecFlyStart = CULng(Val(c(1)))
                     End If
-                    ' A stop with an earlier timestamp than the last start throws
-                    ' OverflowException, since the subtraction is ULong.
-                    If c(2).Trim = "11" Then
+                    ' A stop counts only after a start; one with an earlier timestamp than that
+                    ' start throws OverflowException, since the subtraction is ULong.
+                    If c(2).Trim = "11" AndAlso Started Then
                         ' Mark as "Motors Stopped"
                         Started = False
                         ' Complete the time and make a one row report

@@ -42,6 +42,29 @@ Public Class LogJobTests
     End Sub
 
     <Fact>
+    Public Sub StopBeforeTheFirstStartOfAnOpenedLogIsNoFlight()
+        ' The log begins with a stop and ends with a start. Opened after two_flights.log and then
+        ' again, a start kept from the file before would time its first stop.
+        Dim f = StartForm()
+        Dim midFlightLog = Path.Combine(LogFolder, "mid_flight.log")
+        Try
+            File.WriteAllLines(midFlightLog, {"GPS, 1000000, 3, 300000, 2086", "EV, 5000000, 11",
+                                              "ORGN, 6000000, 0, 45.4642035, 9.1899817, 120",
+                                              "EV, 10000000, 10", "EV, 70000000, 11", "EV, 80000000, 10"})
+            ClickOpenLogFile(f, "two_flights.log")
+            For Each opening In {1, 2}
+                ClickOpenLogFile(f, "mid_flight.log")
+                Assert.StartsWith("File length = 6 lines" & vbCrLf & vbCrLf &
+                                  Flight1.Replace("00:05:07", "00:05:09").Replace("00:06:07", "00:06:09") & "If the file",
+                                  f.txt_LogList.Text)
+            Next
+        Finally
+            CloseForm()
+            File.Delete(midFlightLog)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CancelledOpenFileDialogChangesNothing()
         Dim f = StartForm()
         Try

@@ -94,7 +94,7 @@ Public Class Form1
         Me.btn_Open.Focus()
     End Sub
 
-    Private Sub combo_Type_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_MapType.DropDown
+    Private Sub cmb_MapType_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_MapType.DropDown
         With Me.cmb_MapType.Items
             .Clear()
             .Add("Earth with marker")
@@ -112,7 +112,7 @@ Public Class Form1
         Me.cmb_MapType.Text = Me.GoogleMapType
     End Sub
 
-    Private Sub combo_Type_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_MapType.DropDownClosed
+    Private Sub cmb_MapType_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_MapType.DropDownClosed
         If (Me.cmb_MapType.SelectedItem IsNot Nothing) Then
             Me.GoogleMapType = Me.cmb_MapType.SelectedItem.ToString()
         End If
@@ -143,10 +143,10 @@ Public Class Form1
             Dim myline As String
             myline = Me.txt_LogList.Lines(i)
             If myline.StartsWith("Latitude") Then
-                Dim FistCharInLineCurrent As Integer = txt_LogList.GetFirstCharIndexFromLine(i)
+                Dim FirstCharInLineCurrent As Integer = txt_LogList.GetFirstCharIndexFromLine(i)
                 ' This is the caret's offset from the start of this line. It is negative when the
                 ' caret sits above the line.
-                Dim col As Integer = txt_LogList.SelectionStart - FistCharInLineCurrent
+                Dim col As Integer = txt_LogList.SelectionStart - FirstCharInLineCurrent
                 ' Lines under 60 characters also let the next line qualify. For example, a
                 ' 25-character latitude line plus CRLF is 27, so a double-click at column 10 of
                 ' the longitude line gives col 37.

@@ -10,11 +10,7 @@ Module Module_DateTimeFunctions
         ' GPS time counts from 6 Jan 1980 and a week is 604800 seconds; milliseconds are cut to
         ' whole seconds. Week 1633 with TimeMS 338100 gives 1633*604800 + 338 seconds.
         TotSeconds = (GpsWeek1980 * 7 * 24 * 60 * 60) + (GpsTimeMS \ 1000)
-        Dim d As Date
-        d = New DateTime(1980, 1, 6, 0, 0, 0, DateTimeKind.Utc)
-        With d
-            Return .AddSeconds(TotSeconds)
-        End With
+        Return New DateTime(1980, 1, 6, 0, 0, 0, DateTimeKind.Utc).AddSeconds(TotSeconds)
     End Function
     '==================================================================
     ' DateTime to String
